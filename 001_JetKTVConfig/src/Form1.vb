@@ -232,10 +232,11 @@ Public Class Form1
             labCheckSongDB.ForeColor = Color.Green
             labCheckSongDB.Text = "已確認歌曲資料庫檔案存在。"
 
-            ' The old connection is closed before dbOpen, so only one connection stays open when
-            ' the folder changes.
+            ' The old connections are closed before dbOpen, which opens both again, so only one of
+            ' each stays open when the folder changes.
             If isDBOpen Then
                 conn.Close()
+                juyinConn.Close()
                 isDBOpen = False
                 conn.Dispose()
             End If
@@ -248,7 +249,9 @@ Public Class Form1
 
     Private Sub Form1_Closing(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         dbClose()
-        ' Closing the database first, then exiting the whole application.
+        ' Closing the database first, then exiting the whole application. Mono's Application.Exit
+        ' raises Closing again, so this handler is unhooked before it.
+        RemoveHandler Me.Closing, AddressOf Form1_Closing
         Application.Exit()
     End Sub
 

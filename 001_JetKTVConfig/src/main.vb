@@ -70,7 +70,7 @@ Module Main
             ElseIf inTargetSection Then
                 ' 在目標 section 裡才解析 key=value
                 If line.Contains("=") Then
-                    Dim parts = line.Split("="c, 2)
+                    Dim parts = line.Split(New Char() {"="c}, 2)
                     Dim fileKey = parts(0).Trim()
                     Dim fileValue = parts(1).Trim()
 

@@ -87,4 +87,123 @@ Public Class ConfigTests
                 Assert.Equal(0, Count("FROM Tbl_Song"))
             End Sub)
     End Sub
+    <Fact>
+    Public Sub SavedSettingsComeBackWhenReopenedAndInThePlayer()
+        Run(Sub()
+                Dim f As Form1 = Open()
+                f.TabControl1.SelectedTab = f.tabConfig
+                f.cmbPlayScreen.SelectedIndex = 0
+                f.chkTopMost.Checked = True
+                f.chkRecordRestart.Checked = False
+                f.cmbMixRatio.Text = "0.5"
+                f.cmbLogo.SelectedIndex = 1
+                f.txtZoomRatio.Text = "0.4"
+                f.btnUpdate.PerformClick()
+                Assert.Equal("設定已儲存。", f.labStatus.Text)
+                File.AppendAllText("config.ini", "[SoundEffects]" & vbLf & "soundButton_2=掌聲=大" & vbLf)
+                Dim again As Form1 = Open()
+                Assert.True(again.chkTopMost.Checked)
+                Assert.False(again.chkRecordRestart.Checked)
+                Assert.Equal("0.5", again.cmbMixRatio.Text)
+                Assert.Equal(1, again.cmbLogo.SelectedIndex)
+                Assert.Equal("0.4", again.txtZoomRatio.Text)
+                Assert.Equal("掌聲=大", Main.SoundButton(2))
+                JetKTV2025.Main.StartAPP()
+                Assert.False(JetKTV2025.Main.logoAtRight)
+                Assert.Equal(0, JetKTV2025.Main.playScrren)
+                Assert.Equal("掌聲=大", JetKTV2025.Main.SoundButton(2))
+                Assert.Equal(6, JetKTV2025.Main.langItem)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheSongFolderIsPickedAndCheckedAndClosingClosesTheDatabases()
+        Run(Sub()
+                Dim f As Form1 = Open()
+                f.txtSongDB.Text = "songs"
+                Assert.Equal(Color.Red, f.labCheckSongDB.ForeColor)
+                f.TabControl1.SelectedTab = f.tabConfig
+                f.btnSameFolder.PerformClick()
+                Assert.Equal(".\", f.txtSongDB.Text)
+                Assert.Equal(Color.Green, f.labCheckSongDB.ForeColor)
+                f.Close()
+                Assert.False(Main.isDBOpen)
+            End Sub, alone:=True)
+    End Sub
+
+    <Fact>
+    Public Sub SongsAreListedByFilterAndSearchText()
+        Run(Sub()
+                Dim f As Form1 = Imported()
+                f.cmbSexSQL.Text = "女"
+                f.btnNewSong.PerformClick()
+                Assert.Equal({"天空", "月亮"}, f.dbView.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(5).Text).OrderBy(Function(t) t))
+                Assert.Equal("國語", f.dbView.Items(0).SubItems(1).Text)
+                f.cmbSexSQL.Text = "全部"
+                f.txtSearch.Text = "阿明"
+                f.btnNewSong.PerformClick()
+                Assert.Equal("共顯示 2 首歌曲", f.labShow.Text)
+                f.cmbTypeSQL.Text = "台語"
+                f.btnNewSong.PerformClick()
+                Assert.Equal("海風", f.dbView.Items.Cast(Of ListViewItem).Single().SubItems(5).Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub APickedSongIsEditedAndSavedThroughTheView()
+        Run(Sub()
+                Dim f As Form1 = Imported()
+                f.txtSearch.Text = "月亮"
+                f.btnNewSong.PerformClick()
+                f.dbView.Items(0).Selected = True
+                Assert.Equal("小美", f.txtSingerList.Text)
+                Assert.Equal(Color.Green, f.labCheckFile.ForeColor)
+                f.txtTitle.Text = "小月亮"
+                f.btnWordCalc.PerformClick()
+                Assert.Equal("3", f.txtWord.Text)
+                f.txtSingerList.Text = "美美"
+                f.cmbSex.SelectedIndex = 2
+                f.btnSave.PerformClick()
+                Assert.Equal("更新成功", f.labStatus.Text)
+                Assert.Equal(3L, Value(Main.conn, "SELECT Song_Word AS v FROM Tbl_Song WHERE Song_Title = '小月亮'"))
+                Assert.Equal(2L, Value(Main.conn, "SELECT Singer_Sex AS v FROM Tbl_Singer WHERE Singer_Name = '美美'"))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DeletingASongAfterYesKeepsItsSinger()
+        Run(Sub()
+                Dim f As Form1 = Imported()
+                f.txtSearch.Text = "海風"
+                f.btnNewSong.PerformClick()
+                f.dbView.Items(0).Selected = True
+                Answer(DialogResult.Yes, Sub() f.btnDelete.PerformClick())
+                Assert.Equal("已成功刪除歌曲。", f.labStatus.Text)
+                Assert.Equal(2, Count("FROM Tbl_Song"))
+                Assert.Equal(2, Count("FROM Tbl_Singer"))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AStagedRowIsEditedStoredBackAndRemoved()
+        Run(Sub()
+                Dim f As Form1 = Open()
+                Drop(f, SongFile("國語_男__阿明.mp4"), SongFile("台語_女_小美_海風.mp4"))
+                f.dbView.Items(0).Selected = True
+                Assert.Equal("阿明", f.txtSingerList.Text)
+                f.txtTitle.Text = "晴天"
+                f.txtSingerList.Text = "阿明"
+                f.btnWordCalc.PerformClick()
+                f.btnSave.PerformClick()
+                Assert.Equal("晴天", f.dbView.Items(0).SubItems(5).Text)
+                Assert.NotEqual(Color.Red, f.dbView.Items(0).ForeColor)
+                f.dbView.SelectedItems.Clear()
+                f.dbView.Items(1).Selected = True
+                Answer(DialogResult.Yes, Sub() f.btnDelete.PerformClick())
+                Assert.Equal(1, f.dbView.Items.Count)
+                f.btnAddtoDB.PerformClick()
+                Assert.Equal("晴天", Value(Main.conn, "SELECT Title AS v FROM qty_SongNew WHERE Singer = '阿明'"))
+                Assert.Equal(1, Count("FROM Tbl_Song"))
+            End Sub)
+    End Sub
 End Class

@@ -23,10 +23,11 @@ Module Ui
         Return t
     End Function
 
-    Public Sub Run(body As Action)
+    ''' <summary>alone runs the body on a thread of its own, for one that ends the application.</summary>
+    Public Sub Run(body As Action, Optional alone As Boolean = False)
         Dim failure As ExceptionDispatchInfo = Nothing
         Dim done As New ManualResetEventSlim()
-        work.Add(Sub()
+        Dim job As Action = Sub()
                      Try
                          Environment.CurrentDirectory = NewFolder()
                          body()
@@ -40,8 +41,16 @@ Module Ui
                          JetKTV2025.Main.dbClose()
                          done.Set()
                      End Try
-                 End Sub)
+                 End Sub
+        If alone Then
+            Dim t As New Thread(Sub() job())
+            t.Start()
+        Else
+            work.Add(job)
+        End If
         done.Wait()
+        ' Mono posts the quit of Application.Exit to the first UI thread: it is handled there now.
+        If alone Then work.Add(AddressOf Application.DoEvents)
         If failure IsNot Nothing Then failure.Throw()
     End Sub
 
@@ -64,15 +73,17 @@ Module Ui
         End While
     End Sub
 
-    ''' <summary>Clicks the button of the next message box that answers with result; returns its text.</summary>
+    ''' <summary>Clicks the button of the next message box that answers result (Mono labels it so); returns its caption.</summary>
     Public Function Answer(result As DialogResult, action As Action) As String
         Dim text As String = Nothing
         Dim timer As New Windows.Forms.Timer() With {.Interval = 50}
         AddHandler timer.Tick, Sub()
                                    For Each box As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
-                                       text = box.Text
-                                       box.DialogResult = result
-                                       timer.Stop()
+                                       For Each b As Button In box.Controls.OfType(Of Button)().Where(Function(c) c.Text = result.ToString())
+                                           text = box.Text
+                                           timer.Stop()
+                                           b.PerformClick()
+                                       Next
                                    Next
                                End Sub
         timer.Start()

@@ -20,7 +20,7 @@ Public Class Form1
         ' Setting the controls below raises INIEdit. The flag stops those programmatic changes
         ' from enabling btnUpdate.
         isINIFilling = True
-        chkTopMost.Checked = Me.TopMost
+        chkTopMost.Checked = (topmostSetting = "True")
         chkMixMode.Checked = mixMode
         chkFixSinger.Checked = fixSingerMode
         cmbMixRatio.Text = mixRatio.ToString("0.0")
@@ -475,6 +475,7 @@ Public Class Form1
                 labCheckFile.Text = "已確認歌曲檔案存在。"
             End If
             btnSave.Enabled = False
+            btnDelete.Enabled = True
             isEdit = False
             isFilling = False
 

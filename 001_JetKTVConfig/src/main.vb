@@ -161,6 +161,7 @@ Module Main
         If recordType <> "mp3" And recordType <> "wav" Then
             recordType = "mp3"
         End If
+        recordRestart = (readIniString("Settings", "recordRestart", "Yes") = "Yes")
         zoomAdjValue = readIniString("Adjustment", "zoomAdjValue", zoomAdjValue)
         zoomRatio = readIniString("Adjustment", "zoomRatio", zoomRatio)
         soundVolume = readIniValue("Adjustment", "soundVolume", soundVolume)

@@ -11,5 +11,9 @@ mkfifo "$ready"
 Xvfb -displayfd 3 -screen 0 1920x1080x24 -nolisten tcp 3>"$ready" 2>/dev/null &
 trap 'kill $!; rm -f "$ready"' EXIT
 read -r display <"$ready"
+status=0
 DISPLAY=:$display MONO_IOMAP=all mono "$packages/xunit.runner.console/2.9.3/tools/net452/xunit.console.exe" \
-    bin/JetKTV.Tests.dll -noshadow -parallel none "$@"
+    bin/JetKTV.Tests.dll -noshadow -parallel none "$@" | tee bin/tests.log || status=$?
+# The summary again as a plain closing line: N passed, N failed.
+awk '/Total:/ { gsub(",", ""); print $3 - $5 - $7 - $9 " passed, " $5 + $7 " failed, " $9 " skipped" }' bin/tests.log
+exit $status

@@ -36,6 +36,15 @@ Public Class ConfigTests
         Return f
     End Function
 
+    ''' <summary>After the import, lists the song with this title by search text and picks it.</summary>
+    Private Shared Function Picked(title As String) As Form1
+        Dim f As Form1 = Imported()
+        f.txtSearch.Text = title
+        f.btnNewSong.PerformClick()
+        f.dbView.Items(0).Selected = True
+        Return f
+    End Function
+
     Private Shared Function Count(sql As String) As Integer
         Return CInt(Value(Main.conn, "SELECT COUNT(*) AS v " & sql))
     End Function
@@ -152,10 +161,7 @@ Public Class ConfigTests
     <Fact>
     Public Sub APickedSongIsEditedAndSavedThroughTheView()
         Run(Sub()
-                Dim f As Form1 = Imported()
-                f.txtSearch.Text = "月亮"
-                f.btnNewSong.PerformClick()
-                f.dbView.Items(0).Selected = True
+                Dim f As Form1 = Picked("月亮")
                 Assert.Equal("小美", f.txtSingerList.Text)
                 Assert.Equal(Color.Green, f.labCheckFile.ForeColor)
                 f.txtTitle.Text = "小月亮"
@@ -173,10 +179,7 @@ Public Class ConfigTests
     <Fact>
     Public Sub DeletingASongAfterYesKeepsItsSinger()
         Run(Sub()
-                Dim f As Form1 = Imported()
-                f.txtSearch.Text = "海風"
-                f.btnNewSong.PerformClick()
-                f.dbView.Items(0).Selected = True
+                Dim f As Form1 = Picked("海風")
                 Answer(DialogResult.Yes, Sub() f.btnDelete.PerformClick())
                 Assert.Equal("已成功刪除歌曲。", f.labStatus.Text)
                 Assert.Equal(2, Count("FROM Tbl_Song"))

@@ -110,6 +110,8 @@ Public Class ConfigTests
                 f.btnUpdate.PerformClick()
                 Assert.Equal("設定已儲存。", f.labStatus.Text)
                 File.AppendAllText("config.ini", "[SoundEffects]" & vbLf & "soundButton_2=掌聲=大" & vbLf)
+                ' Reopening starts a new process, with the module's first value.
+                Main.recordRestart = True
                 Dim again As Form1 = Open()
                 Assert.True(again.chkTopMost.Checked)
                 Assert.False(again.chkRecordRestart.Checked)

@@ -84,9 +84,9 @@ static int same(const char *a, size_t n, const char *name) {
     return strlen(name) == n && strncasecmp(a, name, n) == 0;
 }
 
-/* Walks the lines of text. For each line of the section it calls found with the line, its trimmed
- * bounds and whether it is the key's line; at a line outside the section after the section, or at
- * the end, it calls found with is_key = -1. Returns 1 when the section was there. */
+/* Walks the lines of text. At the key's line in the section it calls found with the line, the
+ * next line and the value, with is_key = 1; at the first line after the section, or at the end,
+ * with is_key = -1. It stops when found returns 1. Returns 1 when the section was there. */
 typedef int (*visit)(void *ctx, const char *line, const char *next, const char *value, int is_key);
 
 static int walk(const char *text, const char *sec, const char *key, visit found, void *ctx) {
@@ -135,20 +135,20 @@ int GetPrivateProfileStringW(const char *section, const char *key, const char *d
     return n;
 }
 
-typedef struct { const char *at; int replace; } spot;
+typedef struct { const char *at, *rest; } spot;
 
 static int mark(void *ctx, const char *line, const char *next, const char *value, int is_key) {
     spot *s = ctx;
-    (void)next, (void)value;
+    (void)value;
     s->at = line;
-    s->replace = is_key == 1;
+    s->rest = is_key == 1 ? next : line;
     return 1;
 }
 
 int WritePrivateProfileStringW(const char *sec, const char *k, const char *v, const char *file) {
     char *path = file_name(file), *text = read_all(path);
     if (!text) text = strdup("");
-    spot s = {NULL, 0};
+    spot s = {NULL, NULL};
     buf out = {0};
     add(&out, "", 0);
     if (walk(text, sec, k, mark, &s) && s.at) {
@@ -156,9 +156,7 @@ int WritePrivateProfileStringW(const char *sec, const char *k, const char *v, co
         add(&out, text, s.at - text);
         if (out.len && out.s[out.len - 1] != '\n') adds(&out, "\n");
         adds(&out, k), adds(&out, "="), adds(&out, v), adds(&out, "\n");
-        const char *rest = s.at;
-        if (s.replace) rest = strchr(s.at, '\n') ? strchr(s.at, '\n') + 1 : s.at + strlen(s.at);
-        adds(&out, rest);
+        adds(&out, s.rest);
     } else {
         adds(&out, text);
         if (out.len && out.s[out.len - 1] != '\n') adds(&out, "\n");

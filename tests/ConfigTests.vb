@@ -82,6 +82,12 @@ Public Class ConfigTests
                 Assert.Equal(2L, Value(Main.conn, "SELECT Song_Type AS v FROM Tbl_Song WHERE Song_Title = '海風'"))
                 Assert.Equal("小美、阿明", Value(Main.conn, "SELECT SingerList AS v FROM qty_SongNew WHERE Title = '天空'"))
                 Assert.Equal(3L, Value(Main.conn, "SELECT Singer_Stroke AS v FROM Tbl_Singer WHERE Singer_Name = '小美'"))
+                ' Two more adds take the count past ten: each new song gets an ID of its own.
+                For Each batch As Integer In {7, 1}
+                    Drop(f, Enumerable.Range(Count("FROM Tbl_Song"), batch).Select(Function(n) SongFile("國語_男_阿明_歌" & n & ".mp4")).ToArray())
+                    f.btnAddtoDB.PerformClick()
+                Next
+                Assert.Equal(11, Count("FROM (SELECT DISTINCT Song_ID FROM Tbl_Song)"))
             End Sub)
     End Sub
 
@@ -101,7 +107,6 @@ Public Class ConfigTests
         Run(Sub()
                 Dim f As Form1 = Open()
                 f.TabControl1.SelectedTab = f.tabConfig
-                f.cmbPlayScreen.SelectedIndex = 0
                 f.chkTopMost.Checked = True
                 f.chkRecordRestart.Checked = False
                 f.cmbMixRatio.Text = "0.5"
@@ -128,15 +133,28 @@ Public Class ConfigTests
     End Sub
 
     <Fact>
-    Public Sub TheSongFolderIsPickedAndCheckedAndClosingClosesTheDatabases()
+    Public Sub TheSongFolderIsPickedCheckedOpenedAndSavedAndClosingClosesTheDatabases()
         Run(Sub()
-                Dim f As Form1 = Open()
-                f.txtSongDB.Text = "songs"
-                Assert.Equal(Color.Red, f.labCheckSongDB.ForeColor)
+                Dim f As Form1 = Imported()
+                ' The songs stay in a copy in songs\ and leave the database of the program's folder.
+                File.Copy("song.mdb", Path.Combine("songs", "song.mdb"))
+                Call New OleDbCommand("DELETE FROM Tbl_Song", Main.conn).ExecuteNonQuery()
                 f.TabControl1.SelectedTab = f.tabConfig
-                f.btnSameFolder.PerformClick()
-                Assert.Equal(".\", f.txtSongDB.Text)
+                f.txtSongDB.Text = "none"
+                Assert.Equal(Color.Red, f.labCheckSongDB.ForeColor)
+                ' The folder as the … button gives it.
+                f.txtSongDB.Text = Path.GetFullPath("songs")
                 Assert.Equal(Color.Green, f.labCheckSongDB.ForeColor)
+                f.TabControl1.SelectedTab = f.tabSongEdit
+                f.btnNewSong.PerformClick()
+                Assert.Equal("共顯示 3 首歌曲", f.labShow.Text)
+                f.TabControl1.SelectedTab = f.tabConfig
+                f.btnUpdate.PerformClick()
+                Assert.Equal(Path.GetFullPath("songs") & "\", ReadIni("Settings", "SongDB", ""))
+                f.btnSameFolder.PerformClick()
+                Assert.Equal(Color.Green, f.labCheckSongDB.ForeColor)
+                f.btnUpdate.PerformClick()
+                Assert.Equal(".\", ReadIni("Settings", "SongDB", ""))
                 f.Close()
                 Assert.False(Main.isDBOpen)
             End Sub, alone:=True)
@@ -169,12 +187,17 @@ Public Class ConfigTests
                 f.txtTitle.Text = "小月亮"
                 f.btnWordCalc.PerformClick()
                 Assert.Equal("3", f.txtWord.Text)
-                f.txtSingerList.Text = "美美"
+                f.txtSingerList.Text = "小美&阿明"
                 f.cmbSex.SelectedIndex = 2
                 f.btnSave.PerformClick()
                 Assert.Equal("更新成功", f.labStatus.Text)
                 Assert.Equal(3L, Value(Main.conn, "SELECT Song_Word AS v FROM Tbl_Song WHERE Song_Title = '小月亮'"))
-                Assert.Equal(2L, Value(Main.conn, "SELECT Singer_Sex AS v FROM Tbl_Singer WHERE Singer_Name = '美美'"))
+                Assert.Equal("小美、阿明", Value(Main.conn, "SELECT Song_SingerList AS v FROM Tbl_Song WHERE Song_Title = '小月亮'"))
+                Assert.Equal(2L, Value(Main.conn, "SELECT Singer_Sex AS v FROM Tbl_Singer WHERE Singer_Name = '小美'"))
+                ' Picking another file alone is saved too.
+                Pick(f.fileDialog, SongFile("新.mp4"), Sub() f.btnBrower.PerformClick())
+                f.btnSave.PerformClick()
+                Assert.Equal("新.mp4", Value(Main.conn, "SELECT Song_FileName AS v FROM Tbl_Song WHERE Song_Title = '小月亮'"))
             End Sub)
     End Sub
 

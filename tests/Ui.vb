@@ -92,6 +92,22 @@ Module Ui
         Return text
     End Function
 
+    ''' <summary>Types file into dialog once action shows it, and opens it, as a user picks a file.</summary>
+    Public Sub Pick(dialog As FileDialog, file As String, action As Action)
+        Dim field = Function(name As String) GetType(FileDialog).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(dialog)
+        Dim timer As New Windows.Forms.Timer() With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim open As Button = field("openSaveButton")
+                                   If Not open.Visible Then Return
+                                   timer.Stop()
+                                   CType(field("fileNameComboBox"), ComboBox).Text = file
+                                   open.PerformClick()
+                               End Sub
+        timer.Start()
+        action()
+        timer.Dispose()
+    End Sub
+
     ''' <summary>The first value of the first row of a query, or Nothing.</summary>
     Public Function Value(conn As OleDbConnection, sql As String) As Object
         Dim r As OleDbDataReader = New OleDbCommand(sql, conn).ExecuteReader()

@@ -77,10 +77,12 @@ Public Class Form1
             If ss <> "" Then sInfo &= ss
             cmbMainScreen.Items.Add(sInfo)
             cmbPlayScreen.Items.Add(sInfo)
-            If i = mainScreen Then
+            ' A screen number past the screens present shows as the primary screen, where the
+            ' player puts its windows then.
+            If i = mainScreen Or (scr.Primary And (mainScreen < 0 Or mainScreen >= screens.Length)) Then
                 cmbMainScreen.SelectedIndex = i
             End If
-            If i = playScrren Then
+            If i = playScrren Or (scr.Primary And (playScrren < 0 Or playScrren >= screens.Length)) Then
                 cmbPlayScreen.SelectedIndex = i
             End If
         Next
@@ -338,7 +340,7 @@ Public Class Form1
     ''' <summary>
     ''' Edits count only when the fields are not being filled by code. Then btnSave is enabled.
     ''' </summary>
-    Private Sub DataChange(sender As Object, e As EventArgs) Handles txtTitle.TextChanged, txtSingerList.TextChanged, txtWord.TextChanged, cmbChannel.SelectedIndexChanged, cmbType.SelectedIndexChanged, cmbSex.SelectedIndexChanged
+    Private Sub DataChange(sender As Object, e As EventArgs) Handles txtTitle.TextChanged, txtSingerList.TextChanged, txtWord.TextChanged, cmbChannel.SelectedIndexChanged, cmbType.SelectedIndexChanged, cmbSex.SelectedIndexChanged, txtPath.TextChanged, txtFilename.TextChanged
         If Not isFilling Then
             isEdit = True
             If isEdit Then
@@ -355,7 +357,7 @@ Public Class Form1
         txtSongDB.Text = ".\"
     End Sub
 
-    Private Sub INIEdit(sender As Object, e As EventArgs) Handles chkTopMost.CheckedChanged, chkMixMode.CheckedChanged, chkFixSinger.CheckedChanged, cmbZoomMode.SelectedIndexChanged, cmbMainScreen.SelectedIndexChanged, cmbPlayScreen.SelectedIndexChanged, cmbLogo.SelectedIndexChanged, cmbDriveList.SelectedIndexChanged, txtRecordPath.TextChanged, chkRecordRestart.CheckedChanged, cmbRecordType.TextChanged, txtZoomRatio.TextChanged, txtZoomAdjValue.TextChanged, cmbSoundVolume.TextChanged, cmbVideoRander.SelectedIndexChanged, cmbMixRatio.TextChanged, chkDeInterlace.CheckedChanged, chkRemoter.CheckedChanged
+    Private Sub INIEdit(sender As Object, e As EventArgs) Handles chkTopMost.CheckedChanged, chkMixMode.CheckedChanged, chkFixSinger.CheckedChanged, cmbZoomMode.SelectedIndexChanged, cmbMainScreen.SelectedIndexChanged, cmbPlayScreen.SelectedIndexChanged, cmbLogo.SelectedIndexChanged, cmbDriveList.SelectedIndexChanged, txtRecordPath.TextChanged, txtSongDB.TextChanged, chkRecordRestart.CheckedChanged, cmbRecordType.TextChanged, txtZoomRatio.TextChanged, txtZoomAdjValue.TextChanged, cmbSoundVolume.TextChanged, cmbVideoRander.SelectedIndexChanged, cmbMixRatio.TextChanged, chkDeInterlace.CheckedChanged, chkRemoter.CheckedChanged
         If Not isINIFilling Then
             isINIEdit = True
             If isINIEdit Then
@@ -488,8 +490,8 @@ Public Class Form1
 
     Public Sub saveData()
         Dim id As String = txtID.Text
-        Dim singer As String = txtSingerList.Text
-        ' Singer keeps only the text before the first "、". SingerList below turns "&" into "、".
+        ' "&" is turned into "、" first, so Singer keeps only the text before the first of either.
+        Dim singer As String = txtSingerList.Text.Replace("&", "、")
         If InStr(singer, "、") > 0 Then
             singer = Mid(singer, 1, InStr(singer, "、") - 1)
         End If

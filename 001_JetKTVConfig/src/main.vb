@@ -180,9 +180,9 @@ Module Main
 
     Public Sub dbOpen()
         Dim mb As New OleDbCommand
-        ' songDBPath is joined straight to the file name, so it must end with a path separator.
+        ' songDB is the song.mdb of the folder that the settings tab has just checked.
         conn.ConnectionString =
-            "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & songDBPath & "song.mdb;Jet OLEDB:Database Password=YOUR_DB_PASSWORD;"
+            "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & songDB & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD;"
         conn.Open()
         isDBOpen = True
         mb.CommandText = "Select * From tbl_Song"

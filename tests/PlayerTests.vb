@@ -82,6 +82,7 @@ Public Class PlayerTests
                 Open()
                 Assert.Equal({"語　系　點　歌", "歌　手　點　歌", "排　行　點　歌", "新　進　歌　曲", "自　播　專　區", "點　播　記　錄"}, Listed())
                 Assert.True(DefaultForm(Of frmPlayer)().Visible)
+                Assert.Equal(Screen.PrimaryScreen.Bounds, DefaultForm(Of frmPlayer)().Bounds)
                 Assert.True(DefaultForm(Of frmMarkee)().Visible)
                 Assert.Equal(Screen.PrimaryScreen.Bounds.Right, DefaultForm(Of osdLogo)().Right)
                 Pump(Function() DefaultForm(Of frmPlayer)().Opacity >= 1)
@@ -154,6 +155,7 @@ Public Class PlayerTests
                 Assert.Equal(1, Selection.lstFilename.Items.Count)
                 Pump(Function() Selection.lstFilename.Items.Count = 0)
                 Pump(Function() Not isPlaying)
+                Assert.Equal("", DefaultForm(Of frmMarkee)().nowPlayTitle)
                 Assert.Equal(2L, Value(conn, "SELECT Song_Count AS v FROM Tbl_Song WHERE Song_ID = '3'"))
                 loadMenu("history")
                 Assert.Equal("海風", Main.menu(1).Split(vbTab(0)).Last())
@@ -163,18 +165,29 @@ Public Class PlayerTests
     End Sub
 
     <Fact>
-    Public Sub AutoPlayPlaysOnAndRandomAddQueuesTenAtMost()
+    Public Sub AutoPlayPlaysOnAndRandomAddQueuesTenAtMostAndEscapeGoesToMain()
         RunPlayer(Sub()
                 Open(rankedSongs:=12)
-                loadMenu("autoplay_4")
+                Dim played = Function() CInt(Value(conn, "SELECT SUM(Song_Count) AS v FROM Tbl_Song"))
+                Choose("自　播　專　區")
+                Choose("全部國語自播")
                 Assert.True(autoPlayMode And isPlaying)
-                Dim first As String = songTitle
-                loadMenu("autoadd_1")
-                Assert.Equal(10, Selection.lstFilename.Items.Count)
+                Choose("全部台語自播")
+                Dim count As Integer = played()
+                ' Choosing an entry is no menu level: Escape goes back to main and runs no entry again.
+                Selection.keyCheck(Keys.Escape)
+                Assert.Equal("語　系　點　歌", Listed().First())
+                Assert.Equal(count, played())
+                Choose("自　播　專　區")
+                Choose("國語排行隨機點歌")
+                Choose("國語排行隨機點歌")
+                Selection.keyCheck(Keys.Escape)
+                Assert.Equal("語　系　點　歌", Listed().First())
+                Assert.Equal(20, Selection.lstFilename.Items.Count)
                 Assert.All(Selection.lstFilename.Items.Cast(Of ListViewItem), Sub(i) Assert.True(CInt(Value(conn, "SELECT Song_Count AS v FROM Tbl_Song WHERE Song_ID = '" & i.Tag(6) & "'")) > 0))
                 Selection.lstFilename.Items.Clear()
-                Dim played As Integer = CInt(Value(conn, "SELECT SUM(Song_Count) AS v FROM Tbl_Song"))
-                Pump(Function() CInt(Value(conn, "SELECT SUM(Song_Count) AS v FROM Tbl_Song")) > played)
+                count = played()
+                Pump(Function() played() > count)
                 Assert.True(isPlaying)
             End Sub)
     End Sub
@@ -198,11 +211,17 @@ Public Class PlayerTests
                 Open()
                 Dim markee As frmMarkee = DefaultForm(Of frmMarkee)()
                 markee.nowPlayTitle = "月亮"
-                markee.labMarkee.Left = -markee.labMarkee.Width
-                Pump(Function() markee.labMarkee.Text = "月亮")
+                Dim pass = Sub(text As String)
+                               markee.labMarkee.Left = -markee.labMarkee.Width
+                               Pump(Function() markee.labMarkee.Text = text)
+                           End Sub
+                pass("月亮")
                 Assert.Equal(markee.Width, markee.labMarkee.Left)
-                markee.labMarkee.Left = -markee.labMarkee.Width
-                Pump(Function() markee.labMarkee.Text = markee.ktvMarkee)
+                pass(markee.ktvMarkee)
+                pass("月亮")
+                ' With the title gone the welcome text comes back.
+                markee.nowPlayTitle = ""
+                pass(markee.ktvMarkee)
             End Sub)
     End Sub
 
@@ -215,7 +234,8 @@ Public Class PlayerTests
                 Choose("月亮")
                 Selection.Close()
                 Assert.False(isDBOpen)
-                Assert.Empty(Diagnostics.Process.GetProcessesByName("mpv"))
+                ' mpv is told to end; it is gone a moment later.
+                Pump(Function() Diagnostics.Process.GetProcessesByName("mpv").Length = 0)
             End Sub)
     End Sub
 End Class

@@ -111,13 +111,15 @@ Public Class Form1
         End If
         If id = "" Then
             isPlaying = False
+            frmMarkee.nowPlayTitle = ""
             osdLogo.FadeOut()
             Return
         End If
-        ' A drive letter in the stored path gives way to songFixPath.
+        ' A drive letter in the stored path gives way to songFixPath. mpv draws into the play panel,
+        ' with a software renderer where there is no GPU, and leaves its keys and mouse to frmPlayer.
         If Mid(songPath, 2, 1) = ":" Then songPath = songFixPath & Mid(songPath, 2)
         player = New Process()
-        player.StartInfo = New ProcessStartInfo("mpv", String.Format("--wid={0} ""{1}""", frmPlayer.playPanel.Handle, Path.Combine(songPath, fileName))) With {.UseShellExecute = False}
+        player.StartInfo = New ProcessStartInfo("mpv", String.Format("--wid={0} --gpu-sw --input-vo-keyboard=no --input-cursor=no ""{1}""", frmPlayer.playPanel.Handle, Path.Combine(songPath, fileName))) With {.UseShellExecute = False}
         player.EnableRaisingEvents = True
         AddHandler player.Exited, AddressOf player_Exited
         player.Start()

@@ -468,8 +468,11 @@ Module Main
             End While
             autoDtr.Close()
         End If
-        ' Going back reuses the recorded entry instead of pushing a new one.
-        If Not isBackMenu Then
+        ' Going back reuses the recorded entry instead of pushing a new one. Auto-play and random add
+        ' act on the list shown, as a song does, and are no level.
+        If Mid(func, 1, 4) = "auto" Then
+            needListMenu = False
+        ElseIf Not isBackMenu Then
             ' Deeper levels are pushed up to slot 10. At the cap, each further level overwrites
             ' slot 10.
             lastMenuPos = Math.Min(10, lastMenuPos + 1)

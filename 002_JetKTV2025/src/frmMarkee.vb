@@ -34,15 +34,16 @@ Public Class frmMarkee
             labMarkee.Left = Me.Width
             Dim c As Integer = Int(10 * Rnd()) + 1
             labMarkee.ForeColor = markeeColor(c)
-            ' An empty title leaves the text unchanged; otherwise each pass swaps between the
-            ' title and the welcome text.
+            ' With no title the welcome text shows; otherwise each pass swaps between the title
+            ' and the welcome text.
             If nowPlayTitle <> "" Then
                 If labMarkee.Text = nowPlayTitle Then
                     labMarkee.Text = ktvMarkee
                 Else
                     labMarkee.Text = nowPlayTitle
                 End If
-
+            Else
+                labMarkee.Text = ktvMarkee
             End If
 
         End If

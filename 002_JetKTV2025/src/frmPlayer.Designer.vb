@@ -54,6 +54,7 @@ Partial Class frmPlayer
         Me.Name = "frmPlayer"
         Me.Opacity = 0.0R
         Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Text = "frmPlayer"
         Me.ResumeLayout(False)
 

@@ -48,6 +48,8 @@ Public Class frmPlayer
 
     Private Sub playPanel_DoubleClick(sender As Object, e As EventArgs) Handles playPanel.DoubleClick
         If mainScreen = playScrren Then
+            ' Mono's Focus does not raise a window; BringToFront does.
+            Form1.BringToFront()
             Form1.Focus()
         End If
 

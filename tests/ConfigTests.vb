@@ -88,6 +88,13 @@ Public Class ConfigTests
                     f.btnAddtoDB.PerformClick()
                 Next
                 Assert.Equal(11, Count("FROM (SELECT DISTINCT Song_ID FROM Tbl_Song)"))
+                ' A folder of more than 2000 songs is staged whole.
+                Directory.CreateDirectory("many")
+                For n As Integer = 1 To 2001
+                    File.WriteAllText(Path.Combine("many", "國語_男_阿明_多" & n & ".mp4"), "")
+                Next
+                Drop(f, Path.GetFullPath("many"))
+                Assert.Equal("辨識結果：成功 2001 首歌曲，失敗 0 首歌曲。", f.labStatus.Text)
             End Sub)
     End Sub
 

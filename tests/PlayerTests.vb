@@ -90,6 +90,21 @@ Public Class PlayerTests
     End Sub
 
     <Fact>
+    Public Sub AtAScreenScaleTheLogoOverlayHoldsTheWholeLogo()
+        JetKTV2025.Main.screenScale = 1.5D
+        Try
+            RunPlayer(Sub()
+                    Open()
+                    Dim logo As osdLogo = DefaultForm(Of osdLogo)()
+                    Assert.Equal(logo.logoJetKTV.Size, logo.Size)
+                    Assert.Equal(Screen.PrimaryScreen.Bounds.Right, logo.Right)
+                End Sub)
+        Finally
+            JetKTV2025.Main.screenScale = 1
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub WithoutTheDatabaseTheErrorShowsAndTheMenuStill()
         RunPlayer(Sub()
                 File.Delete("song.mdb")

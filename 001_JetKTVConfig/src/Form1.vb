@@ -604,9 +604,10 @@ Public Class Form1
                     Dim ext As String = System.IO.Path.GetExtension(it).ToLower
                     ' The extension is lowercased before being searched for in the pipe-separated
                     ' list.
-                    If InStr(".mp4|.mpg|.mpeg|.mkv|.avi|.mov", ext) > 0 Then
+                    If InStr("|.mp4|.mpg|.mpeg|.mkv|.avi|.mov|", "|" & ext & "|") > 0 Then
                         If File.Exists(it) Then
                             songCount += 1
+                            If songCount > UBound(tmp) Then ReDim Preserve tmp(songCount * 2)
                             tmp(songCount) = it
                         Else
                             errCount += 1
@@ -617,13 +618,14 @@ Public Class Form1
                 Next
             Else
                 Dim ext As String = System.IO.Path.GetExtension(item).ToLower
-                If InStr(".mp4|.mpg|.mpeg|.mkv|.avi|.mov", ext) = 0 Then
+                If InStr("|.mp4|.mpg|.mpeg|.mkv|.avi|.mov|", "|" & ext & "|") = 0 Then
                     errCount += 1
                 Else
                     If Not File.Exists(item) Then
                         errCount += 1
                     Else
                         songCount += 1
+                        If songCount > UBound(tmp) Then ReDim Preserve tmp(songCount * 2)
                         tmp(songCount) = item
                     End If
                 End If
@@ -654,6 +656,7 @@ Public Class Form1
             dbR.Close()
 
             Dim tmpCount As Integer = songCount
+            If tmpCount > UBound(addSong) Then ReDim Preserve addSong(tmpCount)
             songCount = 0
             For i As Integer = 1 To tmpCount
                 Dim it As String = tmp(i)

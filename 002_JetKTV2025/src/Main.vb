@@ -521,10 +521,10 @@ Module Main
         Return i
     End Function
     Public Sub updatePlayCount(songID As String)
-        ' The "/" in the format string is replaced by the current culture's date separator. Quotes
-        ' in songID are doubled because it is compared as a text literal. LastPlay set here feeds
-        ' the history menu.
-        Dim uSql As String = "Update Tbl_song set Song_Count=Song_Count+1, Song_lastPlay=#" & System.DateTime.Now.ToString("yyyy/MM/dd HH:mm:ss") & "# where Song_ID='" & Replace(songID, "'", "''") & "'"
+        ' The date is written with the invariant culture, so "/" and ":" stay as Access reads them
+        ' whatever the system's separators. Quotes in songID are doubled because it is compared as
+        ' a text literal. LastPlay set here feeds the history menu.
+        Dim uSql As String = "Update Tbl_song set Song_Count=Song_Count+1, Song_lastPlay=#" & System.DateTime.Now.ToString("yyyy/MM/dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "# where Song_ID='" & Replace(songID, "'", "''") & "'"
         Dim dlg As OleDbCommand = New OleDbCommand(uSql, conn)
         dlg.ExecuteNonQuery()
     End Sub

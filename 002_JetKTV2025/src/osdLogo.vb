@@ -15,10 +15,10 @@ Public Class osdLogo
     Private Sub osdLogo_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         logoJetKTV.Left = 0
         logoJetKTV.Top = 0
-        ' The form takes the logo's size before the scale is applied, so with screenScale 1.5 a
-        ' 189x188 logo grows to about 284x282 while the form stays 189x188.
-        Me.Width = logoJetKTV.Width
-        Me.Height = logoJetKTV.Height
+        ' The form takes the logo's size with the scale applied, as the logo gets below, so the
+        ' whole logo shows.
+        Me.Width = Main.screenScale * logoJetKTV.Width
+        Me.Height = Main.screenScale * logoJetKTV.Height
 
         logoJetKTV.Height = Main.screenScale * logoJetKTV.Height
         logoJetKTV.Width = Main.screenScale * logoJetKTV.Width

@@ -90,7 +90,7 @@ Namespace System.Data.OleDb
         ''' <summary>Jet's SELECT TOP n and #date# literals in SQLite's words.</summary>
         Private Shared Function Translate(sql As String) As String
             sql = Regex.Replace(sql, "#(\d{4}[-/.]\d{1,2}[-/.]\d{1,2}[^#]*)#",
-                                Function(m) "'" & DateTime.Parse(m.Groups(1).Value).ToString("yyyy-MM-dd HH:mm:ss") & "'")
+                                Function(m) "'" & DateTime.Parse(m.Groups(1).Value, Globalization.CultureInfo.InvariantCulture).ToString("yyyy-MM-dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "'")
             Dim top As Match = Regex.Match(sql, "^(\s*SELECT\s+)TOP\s+(\d+)\s+", RegexOptions.IgnoreCase)
             If top.Success Then sql = top.Groups(1).Value & sql.Substring(top.Length) & " LIMIT " & top.Groups(2).Value
             Return sql

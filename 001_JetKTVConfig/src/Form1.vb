@@ -99,7 +99,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles btnNewSong.Click
+    Private Sub btnNewSong_Click(sender As Object, e As EventArgs) Handles btnNewSong.Click
         With dbView
             .Clear()
             .View = View.Details

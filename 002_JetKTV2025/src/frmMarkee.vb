@@ -17,7 +17,7 @@ Public Class frmMarkee
     End Property
 
 
-    Private Sub playScreen_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+    Private Sub frmMarkee_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         labMarkee.Left = Me.Width
         ' Rnd() is below 1, so this picks index 1 to 10.
         Dim c As Integer = Int(10 * Rnd()) + 1

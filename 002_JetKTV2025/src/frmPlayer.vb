@@ -11,13 +11,13 @@ Public Class frmPlayer
     End Property
 
 
-    Private Sub playScreen_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmPlayer_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         playPanel.Top = 0
         playPanel.Left = 0
     End Sub
 
-    Private Sub playScreen_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+    Private Sub frmPlayer_SizeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         ' Keeps the panel covering the whole window.
         playPanel.Width = Me.Width
         playPanel.Height = Me.Height

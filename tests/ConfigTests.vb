@@ -133,7 +133,7 @@ Public Class ConfigTests
                 Assert.Equal("掌聲=大", Main.SoundButton(2))
                 JetKTV2025.Main.StartAPP()
                 Assert.False(JetKTV2025.Main.logoAtRight)
-                Assert.Equal(0, JetKTV2025.Main.playScrren)
+                Assert.Equal(0, JetKTV2025.Main.playScreen)
                 Assert.Equal("掌聲=大", JetKTV2025.Main.SoundButton(2))
                 Assert.Equal(6, JetKTV2025.Main.langItem)
             End Sub)

@@ -62,7 +62,7 @@ Public Class Form1
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The sound tab is kept disabled.
         tabSound.Enabled = False
-        ' Runs before the screen loop, which compares each index with mainScreen and playScrren.
+        ' Runs before the screen loop, which compares each index with mainScreen and playScreen.
         Call StartAPP()
         Dim screens As Screen() = Screen.AllScreens
         For i As Integer = 0 To screens.Length - 1
@@ -82,7 +82,7 @@ Public Class Form1
             If i = mainScreen Or (scr.Primary And (mainScreen < 0 Or mainScreen >= screens.Length)) Then
                 cmbMainScreen.SelectedIndex = i
             End If
-            If i = playScrren Or (scr.Primary And (playScrren < 0 Or playScrren >= screens.Length)) Then
+            If i = playScreen Or (scr.Primary And (playScreen < 0 Or playScreen >= screens.Length)) Then
                 cmbPlayScreen.SelectedIndex = i
             End If
         Next
@@ -371,8 +371,8 @@ Public Class Form1
         ' so the text must start with a single-digit screen index.
         mainScreen = CInt(Mid(cmbMainScreen.Text, 1, 1))
         writeIni("Settings", "MainScreen", mainScreen.ToString)
-        playScrren = CInt(Mid(cmbPlayScreen.Text, 1, 1))
-        writeIni("Settings", "PlayScreen", playScrren.ToString)
+        playScreen = CInt(Mid(cmbPlayScreen.Text, 1, 1))
+        writeIni("Settings", "PlayScreen", playScreen.ToString)
         ' Zoom mode items start with their 1-based number, e.g. "3. 維持比例放大" gives 3.
         zoomModeStd = CInt(Mid(cmbZoomMode.Text, 1, 1))
         writeIni("Settings", "ZoomMode", zoomModeStd.ToString)

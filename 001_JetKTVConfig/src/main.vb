@@ -12,7 +12,7 @@ Module Main
          ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     Public version As Object = Application.ProductVersion
     Public mainScreen As Integer = 0
-    Public playScrren As Integer = 1
+    Public playScreen As Integer = 1
     Public nowVolume As Integer = 100
     Public fixSingerMode As Boolean = False
     Public zoomModeStd As Integer = 3
@@ -125,7 +125,7 @@ Module Main
     Public Sub StartAPP()
         '取多機變數
         mainScreen = 0
-        playScrren = 0
+        playScreen = 0
         nowVolume = 100
         zoomModeStd = 3
         fixSingerMode = False
@@ -142,7 +142,7 @@ Module Main
             writeIni("Settings", "volume", "100")
         End If
         mainScreen = readIniValue("Settings", "mainScreen", 0)
-        playScrren = readIniValue("Settings", "playScreen", 0)
+        playScreen = readIniValue("Settings", "playScreen", 0)
         ' The profile calls match keys case-insensitively, so "Volume" reads the "volume" key
         ' seeded above.
         nowVolume = readIniValue("Settings", "Volume", 100)

@@ -15,7 +15,7 @@ Public Class Form1
         ' The config program writes the check box as "True" or "False".
         Me.TopMost = (topmostSetting = "True")
         Me.Location = screenOf(mainScreen).WorkingArea.Location
-        Dim play As Rectangle = screenOf(playScrren).Bounds
+        Dim play As Rectangle = screenOf(playScreen).Bounds
         frmPlayer.Bounds = play
         frmPlayer.Show()
         frmPlayer.fadein()

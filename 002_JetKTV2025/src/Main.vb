@@ -9,7 +9,7 @@ Module Main
     Declare Unicode Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringW" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As StringBuilder, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
     Public version = Application.ProductVersion
     Public mainScreen As Integer = 0
-    Public playScrren As Integer = 1
+    Public playScreen As Integer = 1
     Public nowVolume As Integer = 100
     Public isPaused As Boolean = False
     Public nowDuration As Long = -1
@@ -137,7 +137,7 @@ Module Main
         ' Globals are reset before reading, so each call starts from defaults rather than from the
         ' previous run's values.
         mainScreen = 0
-        playScrren = 0
+        playScreen = 0
         nowVolume = 100
         isPaused = False
         nowDuration = -1
@@ -159,7 +159,7 @@ Module Main
             writeIni("Settings", "volume", "100")
         End If
         mainScreen = Convert.ToInt32(readIniValue("Settings", "mainScreen", 0))
-        playScrren = Convert.ToInt32(readIniValue("Settings", "playScreen", 0))
+        playScreen = Convert.ToInt32(readIniValue("Settings", "playScreen", 0))
         nowVolume = Convert.ToInt32(readIniValue("Settings", "Volume", 100))
         topmostSetting = readIniString("Settings", "Topmost", "No")
         logoAtRight = (readIniString("Settings", "logoAtRight", "Yes") = "Yes")

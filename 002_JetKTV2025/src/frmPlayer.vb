@@ -47,7 +47,7 @@ Public Class frmPlayer
     End Sub
 
     Private Sub playPanel_DoubleClick(sender As Object, e As EventArgs) Handles playPanel.DoubleClick
-        If mainScreen = playScrren Then
+        If mainScreen = playScreen Then
             ' Mono's Focus does not raise a window; BringToFront does.
             Form1.BringToFront()
             Form1.Focus()

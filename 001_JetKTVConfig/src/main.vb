@@ -101,25 +101,25 @@ Module Main
     ''' key read this way.
     ''' </summary>
     Public Function readIniString(ByVal Section As String, ByVal ParamName As String, ByVal ParamDefault As String) As String
-        Dim tmpCstr As String = ""
-        tmpCstr = ReadIni(Section, ParamName, "ERR")
+        Dim value As String = ""
+        value = ReadIni(Section, ParamName, "ERR")
         ' A stored value of "ERR" is treated as a missing key.
-        If tmpCstr = "ERR" Then
-            tmpCstr = ParamDefault
-            writeIni(Section, ParamName, tmpCstr)
+        If value = "ERR" Then
+            value = ParamDefault
+            writeIni(Section, ParamName, value)
         End If
-        readIniString = tmpCstr
+        readIniString = value
     End Function
     Public Function readIniValue(ByVal Section As String, ByVal ParamName As String, ByVal ParamDefault As Decimal) As Decimal
-        Dim tmpCint As Decimal = 0
-        tmpCint = ReadIni(Section, ParamName, "-1")
+        Dim value As Decimal = 0
+        value = ReadIni(Section, ParamName, "-1")
         ' A stored -1 looks the same as a missing key, so it is replaced by the default and
         ' written back.
-        If tmpCint = -1 Then
-            tmpCint = ParamDefault
-            writeIni(Section, ParamName, tmpCint.ToString)
+        If value = -1 Then
+            value = ParamDefault
+            writeIni(Section, ParamName, value.ToString)
         End If
-        readIniValue = tmpCint
+        readIniValue = value
     End Function
 
     Public Sub StartAPP()
@@ -179,26 +179,26 @@ Module Main
     End Sub
 
     Public Sub dbOpen()
-        Dim mb As New OleDbCommand
+        Dim cmd As New OleDbCommand
         ' songDB is the song.mdb of the folder that the settings tab has just checked.
         conn.ConnectionString =
             "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & songDB & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD;"
         conn.Open()
         isDBOpen = True
-        mb.CommandText = "Select * From tbl_Song"
-        mb.Connection = conn
-        Dim dr As OleDbDataReader = mb.ExecuteReader
-        Dim fc As Integer = dr.FieldCount
+        cmd.CommandText = "Select * From tbl_Song"
+        cmd.Connection = conn
+        Dim dr As OleDbDataReader = cmd.ExecuteReader
+        Dim fieldCount As Integer = dr.FieldCount
         ' The reader must be closed before this connection runs another command.
         dr.Close()
         ' Fourteen columns marks the old song table. Adding Song_LastPlay raises the count, so the
         ' column and view are created only once.
-        If fc = 14 Then
-            mb.CommandText = "ALTER TABLE Tbl_Song ADD COLUMN Song_LastPlay DateTime"
-            mb.Connection = conn
-            mb.ExecuteNonQuery()
-            mb.CommandText = "CREATE VIEW qty_SongNew AS SELECT Tbl_Song.Song_ID AS ID, Tbl_Song.Song_Word AS Word, Tbl_Song.Song_Title AS Title, Tbl_Song.Song_Type AS TypeID, Tbl_Song.Song_Volume AS Volume, Tbl_Song.Song_Channel AS Channel, Tbl_Singer.Singer_ID AS SingerID, Tbl_Singer.Singer_Name AS Singer, Tbl_Song.Song_SingerList AS SingerList, Tbl_Song.Song_Path AS Path, Tbl_Song.Song_FileName AS FileName, Tbl_Singer.Singer_Sex AS Sex, Tbl_Song.Song_Count AS [Count], Tbl_Song.Song_CreateDate AS CreateDate, Tbl_Song.Song_LastPlay AS LastPlay, Tbl_Song.Song_Stroke AS Stroke, Tbl_Song.Song_Juyin AS Juyin FROM (Tbl_Singer INNER JOIN Tbl_Song ON Tbl_Singer.Singer_ID = Tbl_Song.Song_Singer) "
-            mb.ExecuteNonQuery()
+        If fieldCount = 14 Then
+            cmd.CommandText = "ALTER TABLE Tbl_Song ADD COLUMN Song_LastPlay DateTime"
+            cmd.Connection = conn
+            cmd.ExecuteNonQuery()
+            cmd.CommandText = "CREATE VIEW qty_SongNew AS SELECT Tbl_Song.Song_ID AS ID, Tbl_Song.Song_Word AS Word, Tbl_Song.Song_Title AS Title, Tbl_Song.Song_Type AS TypeID, Tbl_Song.Song_Volume AS Volume, Tbl_Song.Song_Channel AS Channel, Tbl_Singer.Singer_ID AS SingerID, Tbl_Singer.Singer_Name AS Singer, Tbl_Song.Song_SingerList AS SingerList, Tbl_Song.Song_Path AS Path, Tbl_Song.Song_FileName AS FileName, Tbl_Singer.Singer_Sex AS Sex, Tbl_Song.Song_Count AS [Count], Tbl_Song.Song_CreateDate AS CreateDate, Tbl_Song.Song_LastPlay AS LastPlay, Tbl_Song.Song_Stroke AS Stroke, Tbl_Song.Song_Juyin AS Juyin FROM (Tbl_Singer INNER JOIN Tbl_Song ON Tbl_Singer.Singer_ID = Tbl_Song.Song_Singer) "
+            cmd.ExecuteNonQuery()
 
         End If
         juyinConn.ConnectionString =

@@ -258,8 +258,8 @@ Module Main
     Public Sub languageSetting()
         ' Rows are read in Type_ID order and position i later becomes TypeID=i in the queries.
         ' Menu positions match the types only when Type_ID runs 1, 2, 3 with no gaps.
-        Dim dlg As OleDbCommand = New OleDbCommand("Select * from Tbl_type order by Type_ID", conn)
-        Dim dtr As OleDbDataReader = dlg.ExecuteReader
+        Dim cmd As OleDbCommand = New OleDbCommand("Select * from Tbl_type order by Type_ID", conn)
+        Dim dtr As OleDbDataReader = cmd.ExecuteReader
         Dim i As Integer = 0
         While dtr.Read
             i = i + 1
@@ -488,8 +488,8 @@ Module Main
     End Sub
 
     Public Function loadSong(sql As String, n As Integer) As Integer
-        Dim e As OleDbCommand = New OleDbCommand(sql, conn)
-        Dim dtr1 As OleDbDataReader = e.ExecuteReader
+        Dim cmd As OleDbCommand = New OleDbCommand(sql, conn)
+        Dim dtr1 As OleDbDataReader = cmd.ExecuteReader
 
         Dim i As Integer = 0
         ' With n = -1 every row is loaded, so the result must fit the 5000 slots of menu and
@@ -509,8 +509,8 @@ Module Main
     Public Function loadSinger(sex As Integer) As Integer
         ' Singers are listed in stroke order, and each label starts with the stroke count followed
         ' by "劃".
-        Dim dlg As OleDbCommand = New OleDbCommand("Select * from tbl_singer where singer_sex=" & sex & " order by singer_stroke", conn)
-        Dim dtr As OleDbDataReader = dlg.ExecuteReader
+        Dim cmd As OleDbCommand = New OleDbCommand("Select * from tbl_singer where singer_sex=" & sex & " order by singer_stroke", conn)
+        Dim dtr As OleDbDataReader = cmd.ExecuteReader
         Dim i As Integer = 0
         While dtr.Read
             i = i + 1
@@ -525,8 +525,8 @@ Module Main
         ' whatever the system's separators. Quotes in songID are doubled because it is compared as
         ' a text literal. LastPlay set here feeds the history menu.
         Dim uSql As String = "Update Tbl_song set Song_Count=Song_Count+1, Song_lastPlay=#" & System.DateTime.Now.ToString("yyyy/MM/dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "# where Song_ID='" & Replace(songID, "'", "''") & "'"
-        Dim dlg As OleDbCommand = New OleDbCommand(uSql, conn)
-        dlg.ExecuteNonQuery()
+        Dim cmd As OleDbCommand = New OleDbCommand(uSql, conn)
+        cmd.ExecuteNonQuery()
     End Sub
 
 End Module

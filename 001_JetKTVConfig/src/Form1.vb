@@ -599,8 +599,8 @@ Public Class Form1
         Dim sex() As String = {"女", "男", "團"}
         For Each item As String In files
             If Directory.Exists(item) Then
-                Dim SubDirs As String() = Directory.GetFiles(item, "*.*", System.IO.SearchOption.AllDirectories)
-                For Each it As String In SubDirs
+                Dim folderFiles As String() = Directory.GetFiles(item, "*.*", System.IO.SearchOption.AllDirectories)
+                For Each it As String In folderFiles
                     Dim ext As String = System.IO.Path.GetExtension(it).ToLower
                     ' The extension is lowercased before being searched for in the pipe-separated
                     ' list.
@@ -876,12 +876,12 @@ Public Class Form1
     ''' </summary>
     Public Function getJuyin(ByVal Title As String) As String
 
-        Dim tbl As String = ""
+        Dim sql As String = ""
         Dim yin As String = ""
         For i As Integer = 0 To Title.Length - 1
             Dim ch As String = Title.Substring(i, 1)
-            tbl = "SELECT * FROM Tbl_Spell WHERE Spe_CWord = ?"
-            Dim juyinCmd As New OleDbCommand(tbl, juyinConn)
+            sql = "SELECT * FROM Tbl_Spell WHERE Spe_CWord = ?"
+            Dim juyinCmd As New OleDbCommand(sql, juyinConn)
             juyinCmd.Parameters.AddWithValue("@p1", ch)
             Dim juyinR As OleDbDataReader = juyinCmd.ExecuteReader
             If juyinR.Read Then
@@ -899,41 +899,41 @@ Public Class Form1
     ''' </summary>
     Public Function getStroke(ByVal Title As String) As Integer
 
-        Dim tbl As String = ""
-        Dim str As Integer = 0
+        Dim sql As String = ""
+        Dim stroke As Integer = 0
         Dim ch As String = Title.Substring(0, 1)
-        tbl = "SELECT * FROM Tbl_Stroke WHERE Str_CWord = ?"
-        Dim juyinCmd As New OleDbCommand(tbl, juyinConn)
+        sql = "SELECT * FROM Tbl_Stroke WHERE Str_CWord = ?"
+        Dim juyinCmd As New OleDbCommand(sql, juyinConn)
         juyinCmd.Parameters.AddWithValue("@p1", ch)
         Dim juyinR As OleDbDataReader = juyinCmd.ExecuteReader
         If juyinR.Read Then
-            str = CInt(juyinR("Str_Stroke").ToString)
+            stroke = CInt(juyinR("Str_Stroke").ToString)
         End If
         juyinR.Close()
-        Return str
+        Return stroke
     End Function
 
     Public Function getSingerID(ByVal Singer As String, ByVal Sex As Integer) As Long
 
-        Dim tbl As String = ""
+        Dim sql As String = ""
         Dim id As Long = 0
-        tbl = "SELECT * FROM Tbl_Singer WHERE Singer_Name = ?"
-        Dim juyinCmd As New OleDbCommand(tbl, conn)
-        juyinCmd.Parameters.AddWithValue("@p1", Singer)
-        Dim juyinR As OleDbDataReader = juyinCmd.ExecuteReader
-        If juyinR.Read Then
-            id = CLng(juyinR("Singer_ID").ToString)
+        sql = "SELECT * FROM Tbl_Singer WHERE Singer_Name = ?"
+        Dim singerCmd As New OleDbCommand(sql, conn)
+        singerCmd.Parameters.AddWithValue("@p1", Singer)
+        Dim singerR As OleDbDataReader = singerCmd.ExecuteReader
+        If singerR.Read Then
+            id = CLng(singerR("Singer_ID").ToString)
         End If
-        juyinR.Close()
+        singerR.Close()
         ' An ID of 0 means no singer with this exact name was found, so one is inserted along with
         ' its phonetic and stroke data.
         If id = 0 Then
-            tbl = "INSERT INTO Tbl_Singer (Singer_Name, Singer_Sex, Singer_Juyin, Singer_Stroke) " &
+            sql = "INSERT INTO Tbl_Singer (Singer_Name, Singer_Sex, Singer_Juyin, Singer_Stroke) " &
                         "VALUES (?, ?, ?, ?)"
 
             Dim juyin As String = getJuyin(Singer)
             Dim stroke As Integer = getStroke(Singer)
-            Dim cmd As New OleDbCommand(tbl, conn)
+            Dim cmd As New OleDbCommand(sql, conn)
             cmd.Parameters.AddWithValue("?", Singer)
             cmd.Parameters.AddWithValue("?", Sex)
             cmd.Parameters.AddWithValue("?", juyin)
@@ -942,12 +942,12 @@ Public Class Form1
             If rowsAffected > 0 Then
                 ' The new singer's ID is taken as the highest Singer_ID. This relies on the row
                 ' just inserted having the largest ID.
-                tbl = "SELECT TOP 1 Singer_ID FROM Tbl_Singer ORDER BY Singer_ID DESC"
-                juyinR = New OleDbCommand(tbl, conn).ExecuteReader
-                If juyinR.Read Then
-                    id = CLng(juyinR("Singer_ID").ToString)
+                sql = "SELECT TOP 1 Singer_ID FROM Tbl_Singer ORDER BY Singer_ID DESC"
+                singerR = New OleDbCommand(sql, conn).ExecuteReader
+                If singerR.Read Then
+                    id = CLng(singerR("Singer_ID").ToString)
                 End If
-                juyinR.Close()
+                singerR.Close()
             End If
         End If
 

@@ -1,4 +1,3 @@
-Imports System.Data.Common
 Imports System.Data.OleDb
 
 Module Main

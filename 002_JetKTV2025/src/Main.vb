@@ -1,6 +1,5 @@
 Imports System.Runtime.InteropServices
 Imports System.Text
-Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 Imports System.Data.OleDb
 Imports System.IO
 
